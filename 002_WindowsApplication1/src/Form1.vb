@@ -85,8 +85,8 @@ Public Class Form1
         End If
 
         '下面的过程是构建form3中的列表数据dbox1 
-        If System.IO.File.Exists(Strings.Left(Application.StartupPath, InStrRev(Application.StartupPath, "\")) & "\材料材质和标准号数据库.xls") Then
-            conn.Open("provider=microsoft.jet.oledb.4.0;extended properties=excel 8.0;data source= " & Strings.Left(Application.StartupPath, InStrRev(Application.StartupPath, "\")) & "\材料材质和标准号数据库.xls")
+        If System.IO.File.Exists(Strings.Left(Application.StartupPath, InStrRev(Application.StartupPath, "\")) & "材料材质和标准号数据库.xls") Then
+            conn.Open("provider=microsoft.jet.oledb.4.0;extended properties=excel 8.0;data source= " & Strings.Left(Application.StartupPath, InStrRev(Application.StartupPath, "\")) & "材料材质和标准号数据库.xls")
             sql3 = "select 材质名称 from [材料材质$]"
             rs.Open(sql3, conn, 1, 3)
             Dim clGrid3
@@ -104,8 +104,8 @@ Public Class Form1
         End If
 
         '下面是建立标准号和图号的列表
-        If System.IO.File.Exists(Strings.Left(Application.StartupPath, InStrRev(Application.StartupPath, "\")) & "\材料材质和标准号数据库.xls") Then
-            conn.Open("provider=microsoft.jet.oledb.4.0;extended properties=excel 8.0;data source= " & Strings.Left(Application.StartupPath, InStrRev(Application.StartupPath, "\")) & "\材料材质和标准号数据库.xls")
+        If System.IO.File.Exists(Strings.Left(Application.StartupPath, InStrRev(Application.StartupPath, "\")) & "材料材质和标准号数据库.xls") Then
+            conn.Open("provider=microsoft.jet.oledb.4.0;extended properties=excel 8.0;data source= " & Strings.Left(Application.StartupPath, InStrRev(Application.StartupPath, "\")) & "材料材质和标准号数据库.xls")
             sql4 = "select 标准号图号,名称 from [标准号图号$]"
             rs.Open(sql4, conn, 1, 3)
             Dim clGrid4

@@ -6,7 +6,7 @@ Module Module2
         ' The folder is StartupPath cut after its last backslash, i.e. its parent: "C:\Tools\bin"
         ' gives "C:\Tools\". FileMode.Create replaces any existing file. The line order must match
         ' cxcanshuduqu.
-        Dim canshu As New FileStream(Left(Application.StartupPath, InStrRev(Application.StartupPath, "\")) & "\mxbst.wst", FileMode.Create, FileAccess.Write)
+        Dim canshu As New FileStream(Left(Application.StartupPath, InStrRev(Application.StartupPath, "\")) & "mxbst.wst", FileMode.Create, FileAccess.Write)
         Dim canshusw As New StreamWriter(canshu)
         canshusw.WriteLine(blzl)
         canshusw.WriteLine(blbzh)
