@@ -202,6 +202,12 @@ Public Class Form1
             MsgBox("本程序使用时间到期！", , "请重新下载新程序")
             Exit Sub
         End If
+        duqumxb()
+    End Sub
+    ''' <summary>
+    ''' 读取明细表 behind the trial check: reads the drawing's BOM records into the grid.
+    ''' </summary>
+    Friend Sub duqumxb()
 
         If InitACAD() = False Then  '检查ACAD导入是否成功，
             MsgBox("无法启动ACAD !")
@@ -230,9 +236,9 @@ Public Class Form1
         va = Nothing
         Me.DataGridView1.RowCount = 0
         ' GetBomRecorder fills va with an array of record objects, one per BOM row. If va stays
-        ' Empty, the drawing has no BOM and the grid stays empty.
+        ' Empty, which .NET hands over as Nothing, the drawing has no BOM and the grid stays empty.
         ITHDatabase.GetBomRecorder(va, "")
-        If VarType(va) <> VariantType.Empty Then
+        If va IsNot Nothing Then
             For r = LBound(va) To UBound(va)
                 m = ""
                 mm = ""
@@ -500,16 +506,21 @@ Public Class Form1
     ''' written into it. Both 代号 and 图号 are set because a BOM uses one header or the other.
     ''' </summary>
     Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
-        Dim va
-        Dim j, r, m As Integer
-        Dim k, mm As String
-
         '读取时间防止软件试用期到期
         Dim riqi As Integer = Strings.Left(Format(Now, "Long Date"), 4)
         If riqi >= 2018 Then
             MsgBox("本程序使用时间到期！", , "请重新下载新程序")
             Exit Sub
         End If
+        xierumxb()
+    End Sub
+    ''' <summary>
+    ''' 写入明细表 behind the trial check: writes the grid rows into the drawing's BOM records.
+    ''' </summary>
+    Friend Sub xierumxb()
+        Dim va
+        Dim j, r, m As Integer
+        Dim k, mm As String
 
         If InitACAD() = False Then  '检查ACAD导入是否成功，
             MsgBox("无法启动ACAD !")
@@ -531,7 +542,7 @@ Public Class Form1
 
         va = Nothing
         ITHDatabase.GetBomRecorder(va, "")
-        If VarType(va) <> VariantType.Empty Then
+        If va IsNot Nothing Then
             For r = LBound(va) To UBound(va)
                 k = "" : mm = ""
                 ITHDbBOMRecorder = va(r)
@@ -567,15 +578,21 @@ Public Class Form1
     ''' reads and writes the record items directly, so the grid is neither needed nor changed.
     ''' </summary>
     Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs) Handles ToolStripButton6.Click
-        Dim va
-        Dim j, r As Integer
-        Dim cldanweixs As Single
         '读取时间防止软件试用期到期
         Dim riqi As Integer = Strings.Left(Format(Now, "Long Date"), 4)
         If riqi >= 2018 Then
             MsgBox("本程序使用时间到期！", , "请重新下载新程序")
             Exit Sub
         End If
+        susuanxieru()
+    End Sub
+    ''' <summary>
+    ''' 速算写入 behind the trial check: fills the drawing's BOM records straight from cllist.
+    ''' </summary>
+    Friend Sub susuanxieru()
+        Dim va
+        Dim j, r As Integer
+        Dim cldanweixs As Single
 
         If InitACAD() = False Then  '检查ACAD导入是否成功，
             MsgBox("无法启动ACAD !")
@@ -597,7 +614,7 @@ Public Class Form1
 
         va = Nothing
         ITHDatabase.GetBomRecorder(va, "")
-        If VarType(va) <> VariantType.Empty Then
+        If va IsNot Nothing Then
             For r = LBound(va) To UBound(va)
                 Dim code, code2, clm, clm2, clz1, clz2, clcz1, clcz2, clfz1 As String
                 Dim m, mcxh, daihaoxh, caizhixh, beizhuxh, zhongliangxh, shuliangxh, zongzhongxh As Integer
@@ -754,7 +771,7 @@ Public Class Form1
                                 ITHDbBOMRecorder.SetItem("单重", CStr(a))  '覆盖单重6
                             End If
 
-                            If blfg = -1 Then  '设置是否覆盖
+                            If blfg = 1 Then  '设置是否覆盖
                                 If clfz1 = "" Then
                                     ITHDbBOMRecorder.SetItem("总重", CStr(clzl))
                                 End If

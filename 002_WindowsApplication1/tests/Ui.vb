@@ -2,10 +2,9 @@ Imports System.IO
 Imports System.Threading
 
 ''' <summary>
-''' Runs a test the way the program runs: on a fresh STA thread whose My.Forms default instances
-''' are new, in a fresh copy of the data folder, with Form1 shown (so Form1_Load has read
-''' mxbst.wst and the workbooks). Message boxes that the test reaches are closed and their text
-''' collected.
+''' Runs a test the way the program runs: with new My.Forms default instances, in a fresh copy of
+''' the data folder, with Form1 shown (so Form1_Load has read mxbst.wst and the workbooks).
+''' Message boxes that the test reaches are closed and their text collected.
 ''' </summary>
 Friend Module Ui
     Public ReadOnly Messages As New List(Of String)
@@ -27,28 +26,44 @@ Friend Module Ui
         Environment.SetEnvironmentVariable("ACAD_DRAWING", If(drawing Is Nothing, Nothing, Path.Combine(dir, "test.txt")))
         If drawing IsNot Nothing Then File.WriteAllText(Path.Combine(dir, "test.txt"), drawing)
         Messages.Clear()
-        clgeshu = 0
+        clgeshu = 0 : blmrcz = 0 : blmrczxh = -1
         Dim failure As Exception = Nothing
+        If invoker Is Nothing Then StartUiThread()
+        invoker.Invoke(New Action(Sub()
+                                      Try
+                                          Forms.Form1.Show()
+                                          test()
+                                      Catch ex As Exception
+                                          failure = ex
+                                      Finally
+                                          For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                              f.Dispose()
+                                          Next
+                                      End Try
+                                  End Sub))
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>
+    ''' One thread runs every test, as Mono's Windows Forms wants: it runs a message loop, and its
+    ''' timer closes each message box that a test reaches.
+    ''' </summary>
+    Private invoker As Control
+
+    Private Sub StartUiThread()
+        Dim ready As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
+                                invoker = New Control()
+                                Dim handle = invoker.Handle
                                 Dim closer As New Windows.Forms.Timer With {.Interval = 100}
                                 AddHandler closer.Tick, AddressOf CloseMessageBoxes
                                 closer.Start()
-                                Try
-                                    Forms.Form1.Show()
-                                    test()
-                                Catch ex As Exception
-                                    failure = ex
-                                Finally
-                                    closer.Stop()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                        f.Dispose()
-                                    Next
-                                End Try
-                            End Sub)
+                                ready.Set()
+                                Application.Run()
+                            End Sub) With {.IsBackground = True}
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
-        t.Join()
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        ready.WaitOne()
     End Sub
 
     Private Sub CloseMessageBoxes(sender As Object, e As EventArgs)
@@ -59,6 +74,13 @@ Friend Module Ui
             End If
         Next
     End Sub
+
+    ''' <summary>A drawing's text: a row a line, its values in the order of Keys.</summary>
+    Public Function Bom(ParamArray rows As String()()) As String
+        Return String.Concat(rows.Select(Function(row) String.Join(vbTab, row.Select(Function(v, i) Keys(i) & "=" & v)) & vbLf))
+    End Function
+
+    Public ReadOnly Keys As String() = {"序号", "代号", "名称", "数量", "材料", "单重", "总重", "备注"}
 
     ''' <summary>The drawing file that the CAD host stand-in opened, as it is now.</summary>
     Public Function DrawingNow() As String
