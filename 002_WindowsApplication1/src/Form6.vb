@@ -24,10 +24,9 @@ Public Class Form6
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         ' SelectedIndex is -1 when nothing is selected, and the grid is left unchanged. The list
-        ' position must match the bzhtuhao index. OK writes column 4, but a double-click writes
-        ' column 1.
+        ' position must match the bzhtuhao index. OK, like a double-click, writes column 1.
         If ListBox1.SelectedIndex >= 0 Then
-            Form1.DataGridView1.Rows(hangshu).Cells(4).Value = bzhtuhao(ListBox1.SelectedIndex)
+            Form1.DataGridView1.Rows(hangshu).Cells(1).Value = bzhtuhao(ListBox1.SelectedIndex)
         End If
         Form1.Enabled = True
         Hide()

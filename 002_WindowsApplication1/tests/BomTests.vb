@@ -3,16 +3,6 @@
 ''' check, and the fill-in rules they rest on.
 ''' </summary>
 Public Class BomTests
-    Private Shared ReadOnly Property Main As WindowsApplication1.Form1
-        Get
-            Return Ui.Forms.Form1
-        End Get
-    End Property
-
-    Private Shared Function Cell(row As Integer, column As Integer) As String
-        Return CStr(Main.DataGridView1.Rows(row).Cells(column).Value)
-    End Function
-
     ''' <summary>Reads the drawing into the grid and runs 列表填写 over it.</summary>
     Private Shared Sub ReadAndFill()
         Main.duqumxb()

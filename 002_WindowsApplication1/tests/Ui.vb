@@ -1,6 +1,8 @@
 Imports System.IO
 Imports System.Threading
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs a test the way the program runs: with new My.Forms default instances, in a fresh copy of
 ''' the data folder, with Form1 shown (so Form1_Load has read mxbst.wst and the workbooks).
@@ -15,6 +17,17 @@ Friend Module Ui
             Return Global.WindowsApplication1.My.MyProject.Forms
         End Get
     End Property
+
+    Public ReadOnly Property Main As Form1
+        Get
+            Return Forms.Form1
+        End Get
+    End Property
+
+    ''' <summary>The text in a cell of Form1's grid.</summary>
+    Public Function Cell(row As Integer, column As Integer) As String
+        Return CStr(Main.DataGridView1.Rows(row).Cells(column).Value)
+    End Function
 
     Public Sub Run(test As Action, Optional drawing As String = Nothing)
         Dim dir = Path.Combine(Path.GetTempPath(), "bomtest-" & Guid.NewGuid().ToString("N"))
@@ -31,14 +44,13 @@ Friend Module Ui
         If invoker Is Nothing Then StartUiThread()
         invoker.Invoke(New Action(Sub()
                                       Try
-                                          Forms.Form1.Show()
+                                          Main.Show()
                                           test()
                                       Catch ex As Exception
                                           failure = ex
                                       Finally
-                                          For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                              f.Dispose()
-                                          Next
+                                          Forms.Form1 = Nothing : Forms.Form2 = Nothing : Forms.Form3 = Nothing
+                                          Forms.Form4 = Nothing : Forms.Form5 = Nothing : Forms.Form6 = Nothing
                                       End Try
                                   End Sub))
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
@@ -66,21 +78,28 @@ Friend Module Ui
         ready.WaitOne()
     End Sub
 
+    Private ReadOnly answered As New HashSet(Of Form)
+
     Private Sub CloseMessageBoxes(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType().Name = "MessageBoxForm" Then
+            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso answered.Add(f) Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
                 f.Close()
             End If
         Next
     End Sub
 
-    ''' <summary>A drawing's text: a row a line, its values in the order of Keys.</summary>
+    ''' <summary>A drawing's text: a row a line, its values in the order of ItemNames.</summary>
     Public Function Bom(ParamArray rows As String()()) As String
-        Return String.Concat(rows.Select(Function(row) String.Join(vbTab, row.Select(Function(v, i) Keys(i) & "=" & v)) & vbLf))
+        Return String.Concat(rows.Select(Function(row) String.Join(vbTab, row.Select(Function(v, i) ItemNames(i) & "=" & v)) & vbLf))
     End Function
 
-    Public ReadOnly Keys As String() = {"序号", "代号", "名称", "数量", "材料", "单重", "总重", "备注"}
+    Public ReadOnly ItemNames As String() = {"序号", "代号", "名称", "数量", "材料", "单重", "总重", "备注"}
+
+    ''' <summary>Raises a control's event as Windows Forms does, through its protected On method.</summary>
+    Public Sub Raise(control As Control, method As String, args As EventArgs)
+        GetType(Control).GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {args.GetType()}, Nothing).Invoke(control, {args})
+    End Sub
 
     ''' <summary>The drawing file that the CAD host stand-in opened, as it is now.</summary>
     Public Function DrawingNow() As String
