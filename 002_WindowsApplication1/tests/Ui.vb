@@ -11,7 +11,7 @@ Imports System.Threading
 Friend Module Ui
     Public ReadOnly Messages As New List(Of String)
 
-    ''' <summary>The program's My.Forms: the default instances of this thread.</summary>
+    ''' <summary>The program's My.Forms: the default instances of the UI thread.</summary>
     Public ReadOnly Property Forms As Global.WindowsApplication1.My.MyProject.MyForms
         Get
             Return Global.WindowsApplication1.My.MyProject.Forms
@@ -39,6 +39,7 @@ Friend Module Ui
         Environment.SetEnvironmentVariable("ACAD_DRAWING", If(drawing Is Nothing, Nothing, Path.Combine(dir, "test.txt")))
         If drawing IsNot Nothing Then File.WriteAllText(Path.Combine(dir, "test.txt"), drawing)
         Messages.Clear()
+        ' Module1's fields outlive the forms: give them the values a fresh start has.
         clgeshu = 0 : blmrcz = 0 : blmrczxh = -1
         Dim failure As Exception = Nothing
         If invoker Is Nothing Then StartUiThread()
