@@ -8,10 +8,6 @@ Public Class EditorTests
         Ui.Raise(Main.DataGridView1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
     End Sub
 
-    Private Shared Function Row(index As Integer) As String()
-        Return Enumerable.Range(0, 8).Select(Function(c) Cell(index, c)).ToArray()
-    End Function
-
     <Fact>
     Public Sub NamePickerWritesABoltWithItsNutAndWashersAsFarAsTheGridReaches()
         Ui.Run(Sub()

@@ -29,6 +29,11 @@ Friend Module Ui
         Return CStr(Main.DataGridView1.Rows(row).Cells(column).Value)
     End Function
 
+    ''' <summary>The eight cells of a row of Form1's grid.</summary>
+    Public Function Row(index As Integer) As String()
+        Return Enumerable.Range(0, 8).Select(Function(c) Cell(index, c)).ToArray()
+    End Function
+
     Public Sub Run(test As Action, Optional drawing As String = Nothing)
         Dim dir = Path.Combine(Path.GetTempPath(), "bomtest-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
