@@ -1008,4 +1008,13 @@ Public Class Form1
     Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
 
     End Sub
+
+    ''' <summary>
+    ''' Mono's grid begins editing the current cell on any click on it and on a Ctrl+key. The open
+    ''' editor hides what the pickers, the paste and the context menu write into that cell, and
+    ''' writes its old text back when the edit ends. Only typing and F2 begin an edit.
+    ''' </summary>
+    Private Sub DataGridView1_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles DataGridView1.CellBeginEdit
+        e.Cancel = Control.MouseButtons <> MouseButtons.None Or (Control.ModifierKeys And Keys.Control) = Keys.Control
+    End Sub
 End Class

@@ -71,6 +71,30 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' With real mouse and keys, Mono's grid begins editing the current cell on a click and on a
+    ''' Ctrl+key: the double-click must still open the picker, and what the picker and Ctrl+V write
+    ''' must outlast the click on another cell. Typing still edits.
+    ''' </summary>
+    <Fact>
+    Public Sub WritesIntoTheCurrentCellOutlastRealClicksAndKeys()
+        Ui.Run(Sub()
+                   Dim grid = Main.DataGridView1
+                   grid.RowCount = 3
+                   grid.Rows(0).SetValues("1", "旧", "钢板δ6", "2")
+                   Clipboard.SetText("新" & vbTab & "5")
+                   Ui.RealInput("mousemove", Ui.CellPoint(1, 2), "click", "1", "key", "ctrl+v")
+                   Ui.RealInput("mousemove", Ui.CellPoint(2, 7), "click", "1", "type", "ab")
+                   Ui.RealInput("key", "Return", "mousemove", Ui.CellPoint(0, 1), "click", "1")
+                   Ui.RealInput("click", "--repeat", "2", "--delay", "60", "1")
+                   Assert.True(Forms.Form6.Visible)
+                   Forms.Form6.ListBox1.SelectedIndex = 1
+                   Forms.Form6.Button1.PerformClick()
+                   Ui.RealInput("mousemove", Ui.CellPoint(0, 3), "click", "1")
+                   Assert.Equal({"GB/T 706-2016", "新", "5", "ab"}, {Cell(0, 1), Cell(1, 2), Cell(1, 3), Cell(2, 7)})
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub SettingsAreSavedAndTheNextStartRestoresThem()
         Ui.Run(Sub()

@@ -107,6 +107,22 @@ Friend Module Ui
         GetType(Control).GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {args.GetType()}, Nothing).Invoke(control, {args})
     End Sub
 
+    ''' <summary>Real mouse and keys on the test's display through xdotool, then the events handled.</summary>
+    Public Sub RealInput(ParamArray args As String())
+        Process.Start("xdotool", String.Join(" ", args)).WaitForExit()
+        For i = 1 To 10
+            Application.DoEvents()
+            Thread.Sleep(50)
+        Next
+    End Sub
+
+    ''' <summary>The screen point in the middle of a cell of Form1's grid, as xdotool takes it.</summary>
+    Public Function CellPoint(row As Integer, column As Integer) As String
+        Dim r = Main.DataGridView1.GetCellDisplayRectangle(column, row, False)
+        Dim p = Main.DataGridView1.PointToScreen(New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+        Return p.X & " " & p.Y
+    End Function
+
     ''' <summary>The drawing file that the CAD host stand-in opened, as it is now.</summary>
     Public Function DrawingNow() As String
         Return File.ReadAllText(Environment.GetEnvironmentVariable("ACAD_DRAWING"))

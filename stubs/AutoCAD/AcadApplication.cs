@@ -1,5 +1,5 @@
 // Stand-in for AutoCAD running with the add-on DrareRel.arx loaded and one drawing open; the
-// real host can't run here. The drawing is the text file named by ACAD_DRAWING (see Drawing.cs).
+// real host can't run here. The drawing is the text file named by ACAD_DRAWING (see DrareRel.cs).
 namespace Autodesk.AutoCAD.Interop;
 
 using System;
