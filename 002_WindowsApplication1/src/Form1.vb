@@ -37,16 +37,16 @@ Public Class Form1
             conn.Close()
 
             For zj = 0 To (clGrid.length / 5 - 1)
-                ' Records with a null name are skipped. clgeshu counts only the records taken,
-                ' while the cllist slot is still the sheet record index.
+                ' Records with a null name are skipped. clgeshu counts the records taken and is
+                ' the next cllist slot, so cllist stays in step with Form2's list.
                 If clGrid(0, zj) IsNot DBNull.Value Then   '还可以用trim(),len()来除去值中的空格，如len(trim(clgrid(1,zj)))是用来查出名称中是否有非空格字符
-                    cllist(zj).clname = clGrid(0, zj)
-                    cllist(zj).cldanwei = clGrid(1, zj)  '把材料信息读取放入cllist(zj)结构体中
-                    cllist(zj).clzhongliang = clGrid(2, zj)
-                    cllist(zj).clbiaozhun = clGrid(3, zj)
-                    cllist(zj).clcaizhi = clGrid(4, zj)
+                    cllist(clgeshu).clname = clGrid(0, zj)
+                    cllist(clgeshu).cldanwei = clGrid(1, zj)  '把材料信息读取放入cllist(zj)结构体中
+                    cllist(clgeshu).clzhongliang = clGrid(2, zj)
+                    cllist(clgeshu).clbiaozhun = clGrid(3, zj)
+                    cllist(clgeshu).clcaizhi = clGrid(4, zj)
                     '下面把在数据库中读取的数据添加到编辑器中的材料名称的listbox控件中
-                    Form2.ListBox1.Items.Add(cllist(zj).clname)  '第一个材料名称添加到listbox中
+                    Form2.ListBox1.Items.Add(cllist(clgeshu).clname)  '第一个材料名称添加到listbox中
                     clgeshu = clgeshu + 1
                 End If
             Next
@@ -61,27 +61,25 @@ Public Class Form1
             clGrid2 = rs.GetRows()
             rs.Close()
             conn.Close()
-            Dim n, jj1 As Integer
-            ' n is read before the loop because clgeshu grows inside it. This places the second
-            ' workbook's entries after the first workbook's count.
-            n = clgeshu
+            Dim jj1 As Integer
+            ' The second workbook's entries go on from the first workbook's count.
             For jj1 = 0 To (clGrid2.length / 5 - 1)
 
                 If clGrid2(0, jj1) IsNot DBNull.Value Then   '还可以用trim(),len()来除去值中的空格，如len(trim(clgrid(1,zj)))是用来查出名称中是否有非空格字符
-                    cllist(n + jj1).clname = clGrid2(0, jj1)
-                    cllist(n + jj1).cldanwei = clGrid2(1, jj1)  '把材料信息读取放入cllist(zj)结构体中
-                    cllist(n + jj1).clzhongliang = clGrid2(2, jj1)
-                    cllist(n + jj1).clbiaozhun = clGrid2(3, jj1)
-                    cllist(n + jj1).clcaizhi = clGrid2(4, jj1)
+                    cllist(clgeshu).clname = clGrid2(0, jj1)
+                    cllist(clgeshu).cldanwei = clGrid2(1, jj1)  '把材料信息读取放入cllist(zj)结构体中
+                    cllist(clgeshu).clzhongliang = clGrid2(2, jj1)
+                    cllist(clgeshu).clbiaozhun = clGrid2(3, jj1)
+                    cllist(clgeshu).clcaizhi = clGrid2(4, jj1)
                     '下面把在数据库中读取的数据添加到编辑器中的材料名称的listbox控件中
-                    Form2.ListBox1.Items.Add(cllist(n + jj1).clname)  '第一个材料名称添加到listbox中
+                    Form2.ListBox1.Items.Add(cllist(clgeshu).clname)  '第一个材料名称添加到listbox中
                     clgeshu = clgeshu + 1
                 End If
 
             Next
         End If
         If Form2.ListBox1.Items.Count <> 0 Then
-            Form2.ListBox1.SelectedItem = 0
+            Form2.ListBox1.SelectedIndex = 0
         End If
 
         '下面的过程是构建form3中的列表数据dbox1 
@@ -113,12 +111,11 @@ Public Class Form1
             rs.Close()
             conn.Close()
             ' Two fields are selected, so Length / 2 is the record count. bzhtuhao is indexed by
-            ' sheet record, so it lines up with Form6's list positions only while no record is
-            ' skipped.
+            ' Form6's list position, so a skipped record leaves no gap.
             For ii = 0 To clGrid4.length / 2 - 1
                 If clGrid4(0, ii) IsNot DBNull.Value Then
                     Form6.ListBox1.Items.Add(clGrid4(0, ii) & "  " & clGrid4(1, ii))  '列表中有两栏
-                    bzhtuhao(ii) = clGrid4(0, ii)  '图号加入数组
+                    bzhtuhao(Form6.ListBox1.Items.Count - 1) = clGrid4(0, ii)  '图号加入数组
                 End If
             Next
         End If
@@ -278,7 +275,7 @@ Public Class Form1
                     End If
                     If m = "备注" Then
                         mxbshuju(r).cbz = mm
-                        mxbshuju(r).cmcxh = j
+                        mxbshuju(r).cbzxh = j
                     End If
                 Next
             Next
@@ -653,7 +650,7 @@ Public Class Form1
 
                     If code = "备注" Then
                         clcz2 = code2  '记录一行中的备注项cl2
-                        mcxh = j
+                        beizhuxh = j
                     End If
 
                     If code = "单重" Then
@@ -902,7 +899,7 @@ Public Class Form1
             '以下内容用于把非datagridview的文本转换到datagridview中的---好像还有些bug
             sContent = sContent.Replace(vbCrLf, vbLf)  '把\r\n替换为\n
             sContent = sContent.Replace(vbCr, vbLf)    '把\r替换\n
-            sContent.TrimEnd(New Char() {vbLf})
+            sContent = sContent.TrimEnd(New Char() {vbLf})
             sRows = sContent.Split(vbLf)       '按照\n来分行
             For Each sRowContent In sRows       '循环把每一行数据录入datagridview中
                 sCols = sRowContent.Split(vbTab)       '以制表符为依据把每一行分离为n列
@@ -941,7 +938,7 @@ Public Class Form1
         '以下内容用于把非datagridview的文本转换到datagridview中的---好像还有些bug
         sContent = sContent.Replace(vbCrLf, vbLf)  '把\r\n替换为\n
         sContent = sContent.Replace(vbCr, vbLf)    '把\r替换\n
-        sContent.TrimEnd(New Char() {vbLf})
+        sContent = sContent.TrimEnd(New Char() {vbLf})
         ' Same paste rules as Ctrl+V: LF-separated rows, tab-separated columns, starting at the
         ' current cell.
         sRows = sContent.Split(vbLf)       '按照\n来分行

@@ -51,7 +51,7 @@ Public Class Form2
         ' are overwritten, never inserted.
         If bllm = 1 And InStrRev(cllist(ListBox1.SelectedIndex).clname, "螺栓M") And hangshu + ho < Form1.DataGridView1.RowCount Then
             hcd = ""
-            hc = 0
+            hc = clgeshu
             Dim hh1 As Integer
             If Me.CheckBox3.Checked = True Then
                 Form1.DataGridView1.Rows(hangshu + ho).Cells(1).Value = ""
@@ -63,18 +63,19 @@ Public Class Form2
 
             End If
             ' Assumes the name starts with "螺栓M", so character 4 is the first diameter digit.
-            ' "螺栓M12" gives "螺母M12" because character 5 is a digit. "螺栓M8x30" gives "螺母M8" because
-            ' "x" is not. Only one- or two-digit sizes carry over.
+            ' "螺栓M12" gives "螺母M12" because character 5 is a digit. "螺栓M8x30" and "螺栓M8" give
+            ' "螺母M8". Only one- or two-digit sizes carry over.
             hcd = "螺母M" + Mid(cllist(ListBox1.SelectedIndex).clname, 4, 1)
             ' 48-57 are the character codes of "0"-"9".
-            If (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) And _
+            If Len(cllist(ListBox1.SelectedIndex).clname) >= 5 AndAlso _
+                (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) AndAlso _
                 (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) <= 57) Then
                 hcd = hcd & Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)
             End If
             ' The derived name is written even when no cllist entry matches it.
             Form1.DataGridView1.Rows(hangshu + ho).Cells(2).Value = hcd
-            ' The bounds 0 To clgeshu are inclusive. If nothing matches, hc stays 0 and entry 0's
-            ' standard and material are used.
+            ' The bounds 0 To clgeshu are inclusive. If nothing matches, hc stays clgeshu, the
+            ' first unused entry, so the standard and material are left blank.
             For hh1 = 0 To clgeshu
                 If hcd = cllist(hh1).clname Then
                     hc = hh1
@@ -93,7 +94,7 @@ Public Class Form2
         ' Same as the nut step, one row further down when a nut row was written.
         If blpdq = 1 And InStrRev(cllist(ListBox1.SelectedIndex).clname, "螺栓M") And hangshu + ho < Form1.DataGridView1.RowCount Then
             pcd = ""
-            pc = 0
+            pc = clgeshu
             Dim ww1 As Integer
             If Me.CheckBox3.Checked = True Then
                 Form1.DataGridView1.Rows(hangshu + ho).Cells(1).Value = ""
@@ -104,7 +105,8 @@ Public Class Form2
                 Form1.DataGridView1.Rows(hangshu + ho).Cells(7).Value = ""
             End If
             pcd = "平垫圈" + Mid(cllist(ListBox1.SelectedIndex).clname, 4, 1)
-            If (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) And _
+            If Len(cllist(ListBox1.SelectedIndex).clname) >= 5 AndAlso _
+                (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) AndAlso _
                 (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) <= 57) Then
                 pcd = pcd & Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)
             End If
@@ -127,7 +129,7 @@ Public Class Form2
         ' Spring washer row, placed after whichever of the nut and flat washer rows were written.
         If blthdq = 1 And InStrRev(cllist(ListBox1.SelectedIndex).clname, "螺栓M") And hangshu + ho < Form1.DataGridView1.RowCount Then
             tcd = ""
-            tc = 0
+            tc = clgeshu
             Dim ee1 As Integer
             If Me.CheckBox3.Checked = True Then
                 Form1.DataGridView1.Rows(hangshu + ho).Cells(1).Value = ""
@@ -138,7 +140,8 @@ Public Class Form2
                 Form1.DataGridView1.Rows(hangshu + ho).Cells(7).Value = ""
             End If
             tcd = "弹簧垫圈" + Mid(cllist(ListBox1.SelectedIndex).clname, 4, 1)
-            If (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) And _
+            If Len(cllist(ListBox1.SelectedIndex).clname) >= 5 AndAlso _
+                (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) AndAlso _
                 (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) <= 57) Then
                 tcd = tcd & Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)
             End If
@@ -165,12 +168,13 @@ Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' Cancelling the close keeps this instance and its list, selection and checkbox states alive
-    ''' for the next time it is shown.
+    ''' Cancelling the user's close keeps this instance and its list, selection and checkbox states
+    ''' alive for the next time it is shown. A close for any other reason, such as the application
+    ''' exiting or Windows shutting down, goes ahead.
     ''' </summary>
     Private Sub Form2_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Form1.Enabled = True
-        e.Cancel = True
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
         Me.Hide()
     End Sub
 
@@ -228,7 +232,7 @@ Public Class Form2
         End If
         If bllm = 1 And InStrRev(cllist(ListBox1.SelectedIndex).clname, "螺栓M") And hangshu + ho < Form1.DataGridView1.RowCount Then
             hcd = ""
-            hc = 0
+            hc = clgeshu
             Dim hh1 As Integer
             If Me.CheckBox3.Checked = True Then
                 Form1.DataGridView1.Rows(hangshu + ho).Cells(1).Value = ""
@@ -240,7 +244,8 @@ Public Class Form2
 
             End If
             hcd = "螺母M" + Mid(cllist(ListBox1.SelectedIndex).clname, 4, 1)
-            If (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) And _
+            If Len(cllist(ListBox1.SelectedIndex).clname) >= 5 AndAlso _
+                (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) AndAlso _
                 (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) <= 57) Then
                 hcd = hcd & Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)
             End If
@@ -262,7 +267,7 @@ Public Class Form2
         End If
         If blpdq = 1 And InStrRev(cllist(ListBox1.SelectedIndex).clname, "螺栓M") And hangshu + ho < Form1.DataGridView1.RowCount Then
             pcd = ""
-            pc = 0
+            pc = clgeshu
             Dim ww1 As Integer
             If Me.CheckBox3.Checked = True Then
                 Form1.DataGridView1.Rows(hangshu + ho).Cells(1).Value = ""
@@ -273,7 +278,8 @@ Public Class Form2
                 Form1.DataGridView1.Rows(hangshu + ho).Cells(7).Value = ""
             End If
             pcd = "平垫圈" + Mid(cllist(ListBox1.SelectedIndex).clname, 4, 1)
-            If (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) And _
+            If Len(cllist(ListBox1.SelectedIndex).clname) >= 5 AndAlso _
+                (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) AndAlso _
                 (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) <= 57) Then
                 pcd = pcd & Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)
             End If
@@ -295,7 +301,7 @@ Public Class Form2
         End If
         If blthdq = 1 And InStrRev(cllist(ListBox1.SelectedIndex).clname, "螺栓M") And hangshu + ho < Form1.DataGridView1.RowCount Then
             tcd = ""
-            tc = 0
+            tc = clgeshu
             Dim ee1 As Integer
             If Me.CheckBox3.Checked = True Then
                 Form1.DataGridView1.Rows(hangshu + ho).Cells(1).Value = ""
@@ -306,7 +312,8 @@ Public Class Form2
                 Form1.DataGridView1.Rows(hangshu + ho).Cells(7).Value = ""
             End If
             tcd = "弹簧垫圈" + Mid(cllist(ListBox1.SelectedIndex).clname, 4, 1)
-            If (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) And _
+            If Len(cllist(ListBox1.SelectedIndex).clname) >= 5 AndAlso _
+                (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) >= 48) AndAlso _
                 (Asc(Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)) <= 57) Then
                 tcd = tcd & Mid(cllist(ListBox1.SelectedIndex).clname, 5, 1)
             End If

@@ -1,11 +1,12 @@
 Public Class Form6
     ''' <summary>
-    ''' Cancel the close and only hide the form, so this instance can be shown again. Form1 is
-    ''' re-enabled on every way out of this dialog.
+    ''' Cancel the user's close and only hide the form, so this instance can be shown again; a close
+    ''' for any other reason, such as Windows shutting down, goes ahead. Form1 is re-enabled on every
+    ''' way out of this dialog.
     ''' </summary>
     Private Sub Form6_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Form1.Enabled = True
-        e.Cancel = True
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
         Hide()
     End Sub
 

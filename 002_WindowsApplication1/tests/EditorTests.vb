@@ -38,6 +38,43 @@ Public Class EditorTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The test's workbooks hold a row without a name in 型材数据库, 外购件数据库 and the 标准号图号
+    ''' sheet: each list entry after it must still pick its own row, and the fill-in find it.
+    ''' </summary>
+    <Fact>
+    Public Sub RowsWithoutANameLeaveTheListsAndTheFillInInStep()
+        Ui.Run(Sub()
+                   Main.duqumxb()
+                   Main.ToolStripButton2.PerformClick()
+                   Assert.Equal({"GB/T 8163-2008", "钢管φ89x4", "20", "16.76"}, {Cell(0, 1), Cell(0, 2), Cell(0, 4), Cell(0, 5)})
+                   DoubleClickCell(0, 2)
+                   Forms.Form2.ListBox1.SelectedIndex = 1
+                   Forms.Form2.Button1.PerformClick()
+                   DoubleClickCell(0, 1)
+                   Forms.Form6.ListBox1.SelectedIndex = 2
+                   Forms.Form6.Button1.PerformClick()
+                   Assert.Equal({"GB/T 5780-2000", "角钢L50x5"}, {Cell(0, 1), Cell(0, 2)})
+               End Sub, Ui.Bom({"1", "", "钢管φ89x4", "1", "", "", "", "2000"}), "blank-names")
+    End Sub
+
+    ''' <summary>A bolt whose size is one digit and ends its name, picked by OK and by double-click.</summary>
+    <Fact>
+    Public Sub NamePickerTakesABoltWithAOneDigitSizeAtTheEndOfItsName()
+        Ui.Run(Sub()
+                   Main.DataGridView1.RowCount = 4
+                   DoubleClickCell(0, 2)
+                   Forms.Form2.ListBox1.SelectedIndex = 3
+                   Forms.Form2.Button1.PerformClick()
+                   DoubleClickCell(2, 2)
+                   Forms.Form2.ListBox1.SelectedIndex = 3
+                   Ui.Raise(Forms.Form2.ListBox1, "OnDoubleClick", EventArgs.Empty)
+                   Assert.True(Main.Enabled)
+                   Assert.Equal({"螺栓M8", "螺母M8", "螺栓M8", "螺母M8"}, Enumerable.Range(0, 4).Select(Function(r) Cell(r, 2)))
+                   Assert.Equal({"GB/T 41-2000", "5级"}, {Cell(3, 1), Cell(3, 4)})
+               End Sub, workbooks:="blank-names")
+    End Sub
+
     <Fact>
     Public Sub MaterialRemarkAndNumberPickersWriteTheirColumnAndEveryWayOutEnablesForm1()
         Ui.Run(Sub()

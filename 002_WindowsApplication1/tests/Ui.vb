@@ -34,11 +34,14 @@ Friend Module Ui
         Return Enumerable.Range(0, 8).Select(Function(c) Cell(index, c)).ToArray()
     End Function
 
-    Public Sub Run(test As Action, Optional drawing As String = Nothing)
+    ''' <summary>workbooks names a folder of the test's own workbooks that replace the shipped ones.</summary>
+    Public Sub Run(test As Action, Optional drawing As String = Nothing, Optional workbooks As String = Nothing)
         Dim dir = Path.Combine(Path.GetTempPath(), "bomtest-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
-        For Each f In Directory.GetFiles(Path.Combine(AppContext.BaseDirectory, "data"))
-            File.Copy(f, Path.Combine(dir, Path.GetFileName(f)))
+        For Each folder In If(workbooks Is Nothing, {"data"}, {"data", workbooks})
+            For Each f In Directory.GetFiles(Path.Combine(AppContext.BaseDirectory, folder))
+                File.Copy(f, Path.Combine(dir, Path.GetFileName(f)), True)
+            Next
         Next
         Environment.CurrentDirectory = dir
         Environment.SetEnvironmentVariable("ACAD_DRAWING", If(drawing Is Nothing, Nothing, Path.Combine(dir, "test.txt")))
