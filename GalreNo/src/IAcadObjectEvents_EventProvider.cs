@@ -18,9 +18,9 @@ internal sealed partial class IAcadObjectEvents_EventProvider
 			{
 				return;
 			}
-			foreach (IAcadObjectEvents_SinkHelper isshelper in m_aEventSinkHelpers)
+			foreach (IAcadObjectEvents_SinkHelper sinkHelper in m_aEventSinkHelpers)
 			{
-				m_ConnectionPoint.Unadvise(isshelper.m_dwCookie);
+				m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 			}
 			Marshal.ReleaseComObject(m_ConnectionPoint);
 			m_ConnectionPoint = null;

@@ -32,7 +32,6 @@ public sealed class IAcadObjectEvents_SinkHelper : IAcadObjectEvents
 		if (m_ModifiedDelegate != null)
 		{
 			m_ModifiedDelegate(acadObject);
-			return;
 		}
 	}
 
@@ -54,11 +53,9 @@ internal sealed partial class IAcadObjectEvents_EventProvider : IAcadObjectEvent
 	{
 		// The connection point is looked up lazily, on the first add or after the last remove, not
 		// in the constructor.
-		var connectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)null;
 		byte[] guidBytes = [219, 28, 218, 147, 124, 235, 88, 66, 160, 110, 232, 188, 151, 162, 25, 173];
 		var guid = new Guid(guidBytes);
-		m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
-		m_ConnectionPoint = connectionPoint;
+		m_ConnectionPointContainer.FindConnectionPoint(ref guid, out m_ConnectionPoint);
 		// A fresh list is created every time Init runs, because removing the last handler sets it
 		// to null.
 		m_aEventSinkHelpers = [];
@@ -78,14 +75,12 @@ internal sealed partial class IAcadObjectEvents_EventProvider : IAcadObjectEvent
 				{
 					Init();
 				}
-				var isshelper = new IAcadObjectEvents_SinkHelper();
-				int dwCookie = 0;
+				var sinkHelper = new IAcadObjectEvents_SinkHelper();
 				// Advise runs before the delegate is attached. If Advise throws, nothing is added
 				// to the list.
-				m_ConnectionPoint.Advise(isshelper, out dwCookie);
-				isshelper.m_dwCookie = dwCookie;
-				isshelper.m_ModifiedDelegate = value;
-				m_aEventSinkHelpers.Add(isshelper);
+				m_ConnectionPoint.Advise(sinkHelper, out sinkHelper.m_dwCookie);
+				sinkHelper.m_ModifiedDelegate = value;
+				m_aEventSinkHelpers.Add(sinkHelper);
 			}
 			finally
 			{
@@ -106,19 +101,19 @@ internal sealed partial class IAcadObjectEvents_EventProvider : IAcadObjectEvent
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						do
 						{
-							var isshelper = (IAcadObjectEvents_SinkHelper)m_aEventSinkHelpers[num];
+							var sinkHelper = (IAcadObjectEvents_SinkHelper)m_aEventSinkHelpers[index];
 							// Equals compares delegates by target and method, so only the first
 							// matching subscription is removed, even when the same handler was
 							// added more than once.
-							if (isshelper.m_ModifiedDelegate != null && isshelper.m_ModifiedDelegate.Equals(value))
+							if (sinkHelper.m_ModifiedDelegate != null && sinkHelper.m_ModifiedDelegate.Equals(value))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(isshelper.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 								// count is the size before RemoveAt, so a value of 1 or less means
 								// the list is now empty. The connection point is then released,
 								// and the next add calls Init again.
@@ -128,11 +123,10 @@ internal sealed partial class IAcadObjectEvents_EventProvider : IAcadObjectEvent
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 								}
-								// quit loop
 								break;
 							}
-							num++;
-						} while (num < count);
+							index++;
+						} while (index < count);
 					}
 				}
 			}
@@ -151,7 +145,7 @@ internal sealed partial class IAcadObjectEvents_EventProvider : IAcadObjectEvent
 	/// </summary>
 	public IAcadObjectEvents_EventProvider(object connectionPointContainer)
 	{
-		m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(connectionPointContainer);
+		m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)connectionPointContainer;
 	}
 
 	public void Dispose()
