@@ -396,7 +396,7 @@ Public Class Form1
                             Next       'f 转化为乘号后面的数（Val只是用来转换字符串中数字开头部分的数）
                             ' Val reads only the leading number after the separator. "600*300*2"
                             ' gives f = 300, so anything after a second separator is ignored.
-                            f = Val((Strings.Right(Me.DataGridView1.Rows(i).Cells(7).Value, Len(Me.DataGridView1.Rows(i).Cells(7).Value) - n2)))
+                            f = Val(Strings.Right(Me.DataGridView1.Rows(i).Cells(7).Value, Len(Me.DataGridView1.Rows(i).Cells(7).Value) - n2))
                         End If
                         If n1 = 0 Or n1 = 3 Then  '如果600*300*2或φ12，找出第一个数字，用来计算重量
                             For h = 1 To Len(Me.DataGridView1.Rows(i).Cells(7).Value)
@@ -613,15 +613,15 @@ Public Class Form1
         ITHDatabase.GetBomRecorder(va, "")
         If va IsNot Nothing Then
             For r = LBound(va) To UBound(va)
-                Dim code, code2, clm, clm2, clz1, clz2, clcz1, clcz2, clfz1 As String
+                Dim code, code2, clm, clm2, clz1, clsl, clcz1, clbz, clfz1 As String
                 Dim m, mcxh, daihaoxh, caizhixh, beizhuxh, zhongliangxh, shuliangxh, zongzhongxh As Integer
 
                 ' A Dim without an initializer inside a loop keeps its value from the previous
                 ' pass in VB, so these resets stop one record's fields leaking into the next.
                 code = "" : code2 = "" : clm = "" : mcxh = 0
                 clm2 = "" : daihaoxh = 0 : clcz1 = "" : caizhixh = 0
-                clcz2 = "" : beizhuxh = 0 : clz1 = "" : zhongliangxh = 0
-                clz2 = "" : shuliangxh = 0 : clfz1 = "" : zongzhongxh = 0
+                clbz = "" : beizhuxh = 0 : clz1 = "" : zhongliangxh = 0
+                clsl = "" : shuliangxh = 0 : clfz1 = "" : zongzhongxh = 0
                 ITHDbBOMRecorder = va(r)
 
                 m = ITHDbBOMRecorder.Count
@@ -649,7 +649,7 @@ Public Class Form1
                     End If
 
                     If code = "备注" Then
-                        clcz2 = code2  '记录一行中的备注项cl2
+                        clbz = code2  '记录一行中的备注项clbz
                         beizhuxh = j
                     End If
 
@@ -659,7 +659,7 @@ Public Class Form1
                     End If
 
                     If code = "数量" Then
-                        clz2 = code2  '记录一行中的数量项clz2
+                        clsl = code2  '记录一行中的数量项clsl
                         shuliangxh = j    '记录一行中的数量项行号
                     End If
 
@@ -686,23 +686,23 @@ Public Class Form1
                         If cllist(j).cldanwei <> 1 Then   '单位如果是1则是外购件，如果是1000或1000000则是各种型材
                             ' m is reused here as a character index; the item count it held is no
                             ' longer needed.
-                            For m = 1 To Len(clcz2)  '找出备注栏中的乘号 × 的位置为n
-                                If Mid(clcz2, m, 1) = "*" Then
+                            For m = 1 To Len(clbz)  '找出备注栏中的乘号 × 的位置为n
+                                If Mid(clbz, m, 1) = "*" Then
                                     n1 = 1 : n2 = m
                                     Exit For
-                                ElseIf Mid(clcz2, m, 1) = "×" Then
+                                ElseIf Mid(clbz, m, 1) = "×" Then
                                     n1 = 1 : n2 = m
                                     Exit For
-                                ElseIf Mid(clcz2, m, 1) = "x" Then
+                                ElseIf Mid(clbz, m, 1) = "x" Then
                                     n1 = 1 : n2 = m
                                     Exit For
-                                ElseIf Mid(clcz2, m, 1) = "X" Then
+                                ElseIf Mid(clbz, m, 1) = "X" Then
                                     n1 = 1 : n2 = m
                                     Exit For
-                                ElseIf Mid(clcz2, m, 1) = "+" Then
+                                ElseIf Mid(clbz, m, 1) = "+" Then
                                     n1 = 2 : n2 = m
                                     Exit For
-                                ElseIf Mid(clcz2, m, 1) = "φ" Then
+                                ElseIf Mid(clbz, m, 1) = "φ" Then
                                     n1 = 3 : n2 = m
                                     Exit For
                                 End If
@@ -710,18 +710,18 @@ Public Class Form1
 
                             If n1 = 1 Or n1 = 2 Then  '如果1000*1000等情况（乘号），找出乘号前的第一个数字转换为d
                                 For m = 1 To n2 - 1
-                                    If Asc(Mid(clcz2, m, 1)) >= 48 And Asc(Mid(clcz2, m, 1)) <= 57 Then
-                                        d = d & Mid(clcz2, m, n2 - m)
+                                    If Asc(Mid(clbz, m, 1)) >= 48 And Asc(Mid(clbz, m, 1)) <= 57 Then
+                                        d = d & Mid(clbz, m, n2 - m)
                                         Exit For
                                     End If
                                 Next
-                                f = Val((Strings.Right(clcz2, Len(clcz2) - n2)))   'f 转化为乘号后面的数（Val只是用来转换字符串中数字开头部分的数）
+                                f = Val(Strings.Right(clbz, Len(clbz) - n2))   'f 转化为乘号后面的数（Val只是用来转换字符串中数字开头部分的数）
                             End If
 
                             If n1 = 0 Or n1 = 3 Then  '如果600*300*2或φ12，找出第一个数字，用来计算重量
-                                For m = 1 To Len(clcz2)
-                                    If Asc(Mid(clcz2, m, 1)) >= 48 And Asc(Mid(clcz2, m, 1)) <= 57 Then
-                                        d = Strings.Right(clcz2, Len(clcz2) - m + 1)
+                                For m = 1 To Len(clbz)
+                                    If Asc(Mid(clbz, m, 1)) >= 48 And Asc(Mid(clbz, m, 1)) <= 57 Then
+                                        d = Strings.Right(clbz, Len(clbz) - m + 1)
                                         Exit For
                                     End If
                                 Next
@@ -755,8 +755,8 @@ Public Class Form1
                             a = Format(cllist(j).clzhongliang, "#.####")
                         End If
 
-                        ' clz2 is the 数量 text and is converted implicitly for the multiplication.
-                        clzl = Format(a * clz2, "#.####")  '计算总重
+                        ' clsl is the 数量 text and is converted implicitly for the multiplication.
+                        clzl = Format(a * clsl, "#.####")  '计算总重
                         '此处判断是否能填入的变量已经在前面---编辑程序的时候已经判断过了
                         If blzl = 1 Then  '单重5
 
@@ -836,8 +836,7 @@ Public Class Form1
         For i = 2 To 3
             s = s & vbLf & vbCr & vbLf & vbCr & myStr(i)
         Next
-        Dim xt As Integer
-        xt = MsgBox(s, , "关于程序")
+        MsgBox(s, , "关于程序")
 
         s = "1、程序采用VB.net开发，需要.NET Framework 4.0支持。"
         s = s & vbNewLine & "2、支持Win2000、WinXP、Vista、Win7操作系统。"

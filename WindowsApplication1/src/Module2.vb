@@ -37,21 +37,21 @@ Module Module2
         ' keeps its previous value.
         On Error Resume Next
         Dim canshu As New FileStream(Left(Application.StartupPath, InStrRev(Application.StartupPath, "\")) & "mxbst.wst", FileMode.Open, FileAccess.Read)
-        Dim canshusw As New StreamReader(canshu)
-        blzl = canshusw.ReadLine()
-        blbzh = canshusw.ReadLine()
-        blcz = canshusw.ReadLine()
-        blfg = canshusw.ReadLine()
-        bllm = canshusw.ReadLine()
-        blpdq = canshusw.ReadLine()
-        blthdq = canshusw.ReadLine()
-        blcddw = canshusw.ReadLine()
+        Dim canshusr As New StreamReader(canshu)
+        blzl = canshusr.ReadLine()
+        blbzh = canshusr.ReadLine()
+        blcz = canshusr.ReadLine()
+        blfg = canshusr.ReadLine()
+        bllm = canshusr.ReadLine()
+        blpdq = canshusr.ReadLine()
+        blthdq = canshusr.ReadLine()
+        blcddw = canshusr.ReadLine()
 
-        blmjdw = canshusw.ReadLine()
+        blmjdw = canshusr.ReadLine()
 
 
-        blsjklj1 = canshusw.ReadLine()
-        blsjklj2 = canshusw.ReadLine()
+        blsjklj1 = canshusr.ReadLine()
+        blsjklj2 = canshusr.ReadLine()
 
         ' A missing line reads as Nothing, which equals "" in Visual Basic, so it also gets the
         ' default path.
@@ -63,11 +63,11 @@ Module Module2
         End If
 
 
-        blsjk1 = canshusw.ReadLine()
+        blsjk1 = canshusr.ReadLine()
 
 
-        blsjk2 = canshusw.ReadLine()
-        canshusw.Close()
+        blsjk2 = canshusr.ReadLine()
+        canshusr.Close()
 
     End Sub
 
